@@ -1,5 +1,9 @@
 Class MainWindow
     Dim blnReady As Boolean
+    Dim strFileName As String = ""
+    Dim openFileDlgVM As IOpenFileDlgVM = New OpenFileDlgVM
+    Dim saveAsFileDlgVM As ISaveAsFileDlgVM = New SaveAsFileDlgVM
+    Dim searchDlgVM As ISearchDlgVM = New SearchDlgVM
 
     Public Sub New()
 
@@ -22,5 +26,97 @@ Class MainWindow
         ' The status area grows by 44 and the tabs shrink by 50.
         expander.Height = 99
         tabControl.Height = 410
+    End Sub
+
+    Private Function EditorText() As String
+        Return New TextRange(myRichTextBox.Document.ContentStart, myRichTextBox.Document.ContentEnd).Text
+    End Function
+
+    Private Sub New_Click(sender As Object, e As RoutedEventArgs) Handles AppCmdNew.Click, AppCmdNewQAT.Click, [New].Click
+        myRichTextBox.Document.Blocks.Clear()
+        strFileName = ""
+        tabNothing.IsSelected = True
+    End Sub
+
+    Private Sub Open_Click(sender As Object, e As RoutedEventArgs) Handles AppCmdOpen.Click, AppCmdOpenQAT.Click, Open.Click
+        tabNothing.IsSelected = True
+        Dim fileName = openFileDlgVM.OpenFileDlg(myRichTextBox)
+        If fileName <> "" Then strFileName = fileName
+    End Sub
+
+    Private Sub SaveAs_Click(sender As Object, e As RoutedEventArgs) Handles AppCmdSaveAs.Click, AppCmdSaveAsQAT.Click, SaveAs.Click
+        saveAsFileDlgVM.SaveAsFileDlg(EditorText(), myRichTextBox)
+    End Sub
+
+    Private Sub Save_Click(sender As Object, e As RoutedEventArgs) Handles Save.Click
+        If strFileName = "" Then
+            SaveAs_Click(sender, e)
+        Else
+            File.WriteAllText(strFileName, EditorText())
+        End If
+    End Sub
+
+    Private Sub Print_Click(sender As Object, e As RoutedEventArgs) Handles AppCmdPrint.Click
+        Dim dlg As New PrintDialog
+        If dlg.ShowDialog() = True Then
+            dlg.PrintDocument(CType(myRichTextBox.Document, IDocumentPaginatorSource).DocumentPaginator, Title)
+        End If
+    End Sub
+
+    Private Sub Close_Click(sender As Object, e As RoutedEventArgs) Handles AppCmdClose.Click, AppCmdCloseQAT.Click
+        Me.Close()
+    End Sub
+
+    Private Sub Cut_Click(sender As Object, e As RoutedEventArgs) Handles ClipboardCmdCut.Click
+        ApplicationCommands.Cut.Execute(Nothing, myRichTextBox)
+    End Sub
+
+    Private Sub Copy_Click(sender As Object, e As RoutedEventArgs) Handles ClipboardCmdCopy.Click
+        ApplicationCommands.Copy.Execute(Nothing, myRichTextBox)
+    End Sub
+
+    Private Sub Paste_Click(sender As Object, e As RoutedEventArgs) Handles ClipboardCmdPaste.Click
+        ApplicationCommands.Paste.Execute(Nothing, myRichTextBox)
+    End Sub
+
+    Private Sub Undo_Click(sender As Object, e As RoutedEventArgs) Handles UndoRibbonButton.Click
+        ApplicationCommands.Undo.Execute(Nothing, myRichTextBox)
+    End Sub
+
+    Private Sub Redo_Click(sender As Object, e As RoutedEventArgs) Handles RedoRibbonButton.Click
+        ApplicationCommands.Redo.Execute(Nothing, myRichTextBox)
+    End Sub
+
+    Private Sub Left_Click(sender As Object, e As RoutedEventArgs) Handles LeftAlignRibbonButton.Click
+        EditingCommands.AlignLeft.Execute(Nothing, myRichTextBox)
+    End Sub
+
+    Private Sub Center_Click(sender As Object, e As RoutedEventArgs) Handles CenterRibbonButton.Click
+        EditingCommands.AlignCenter.Execute(Nothing, myRichTextBox)
+    End Sub
+
+    Private Sub Right_Click(sender As Object, e As RoutedEventArgs) Handles RightAlignRibbonButton.Click
+        EditingCommands.AlignRight.Execute(Nothing, myRichTextBox)
+    End Sub
+
+    Private Sub Bold_Click(sender As Object, e As RoutedEventArgs) Handles BoldRibbonButton.Click
+        EditingCommands.ToggleBold.Execute(Nothing, myRichTextBox)
+    End Sub
+
+    Private Sub Italic_Click(sender As Object, e As RoutedEventArgs) Handles ItalicRibbonButton.Click
+        EditingCommands.ToggleItalic.Execute(Nothing, myRichTextBox)
+    End Sub
+
+    Private Sub Underline_Click(sender As Object, e As RoutedEventArgs) Handles UnderlineRibbonButton.Click
+        EditingCommands.ToggleUnderline.Execute(Nothing, myRichTextBox)
+    End Sub
+
+    Private Sub Bullets_Click(sender As Object, e As RoutedEventArgs) Handles BulletsRibbonButton.Click
+        EditingCommands.ToggleBullets.Execute(Nothing, myRichTextBox)
+    End Sub
+
+    Private Sub Search_Click(sender As Object, e As RoutedEventArgs) Handles SearchRibbonButton.Click
+        tabNothing.IsSelected = True
+        searchDlgVM.SearchDlg(myRichTextBox)
     End Sub
 End Class
