@@ -4,6 +4,7 @@ Class MainWindow
     Dim openFileDlgVM As IOpenFileDlgVM = New OpenFileDlgVM
     Dim saveAsFileDlgVM As ISaveAsFileDlgVM = New SaveAsFileDlgVM
     Dim searchDlgVM As ISearchDlgVM = New SearchDlgVM
+    Dim msgBoxService As IMsgBoxService = New MsgBoxService
 
     Public Sub New()
 
@@ -12,6 +13,10 @@ Class MainWindow
 
         ' 在 InitializeComponent() 调用之后添加任何初始化。
         Me.WindowStartupLocation = WindowStartupLocation.CenterScreen
+        AppCmdNewQAT.Visibility = If(MySettings.Default.AppCmdNewQAT_Visible, Visibility.Visible, Visibility.Collapsed)
+        AppCmdOpenQAT.Visibility = If(MySettings.Default.AppCmdOpenQAT_Visible, Visibility.Visible, Visibility.Collapsed)
+        AppCmdSaveAsQAT.Visibility = If(MySettings.Default.AppCmdSaveAsQAT_Visible, Visibility.Visible, Visibility.Collapsed)
+        AppCmdCloseQAT.Visibility = If(MySettings.Default.AppCmdCloseQAT_Visible, Visibility.Visible, Visibility.Collapsed)
         blnReady = True
         Me.DataContext = New TestingViewModel
     End Sub
@@ -26,6 +31,39 @@ Class MainWindow
         ' The status area grows by 44 and the tabs shrink by 50.
         expander.Height = 99
         tabControl.Height = 410
+    End Sub
+
+    Private Sub MainWindow_Closed(sender As Object, e As EventArgs) Handles Me.Closed
+        ' A button taken off the QAT by the ribbon's context menu is no longer among its items.
+        Dim qatItems = RibbonWPF.QuickAccessToolBar.Items
+        MySettings.Default.AppCmdNewQAT_Visible = qatItems.Contains(AppCmdNewQAT) AndAlso AppCmdNewQAT.Visibility = Visibility.Visible
+        MySettings.Default.AppCmdOpenQAT_Visible = qatItems.Contains(AppCmdOpenQAT) AndAlso AppCmdOpenQAT.Visibility = Visibility.Visible
+        MySettings.Default.AppCmdSaveAsQAT_Visible = qatItems.Contains(AppCmdSaveAsQAT) AndAlso AppCmdSaveAsQAT.Visibility = Visibility.Visible
+        MySettings.Default.AppCmdCloseQAT_Visible = qatItems.Contains(AppCmdCloseQAT) AndAlso AppCmdCloseQAT.Visibility = Visibility.Visible
+        MySettings.Default.Save()
+    End Sub
+
+    Private Sub RestoreQAT_Click(sender As Object, e As RoutedEventArgs) Handles RestoreQATRibbonButton.Click
+        Dim qatButtons = {AppCmdNewQAT, AppCmdOpenQAT, AppCmdSaveAsQAT, AppCmdCloseQAT}
+        For i = 0 To qatButtons.Length - 1
+            If Not RibbonWPF.QuickAccessToolBar.Items.Contains(qatButtons(i)) Then RibbonWPF.QuickAccessToolBar.Items.Insert(i, qatButtons(i))
+            qatButtons(i).Visibility = Visibility.Visible
+        Next
+    End Sub
+
+    Private Sub BackgroundWhite_Click(sender As Object, e As RoutedEventArgs) Handles BackgroundWhiteRibbonButton.Click
+        myTextBox.Background = Brushes.White
+        myRichTextBox.Background = Brushes.White
+    End Sub
+
+    Private Sub BackgroundGreen_Click(sender As Object, e As RoutedEventArgs) Handles BackgroundGreenRibbonButton.Click
+        myTextBox.Background = Brushes.LightGreen
+        myRichTextBox.Background = Brushes.LightGreen
+    End Sub
+
+    Private Sub Info_Click(sender As Object, e As RoutedEventArgs) Handles Info.Click
+        Dim asm = Reflection.Assembly.GetExecutingAssembly().GetName()
+        msgBoxService.Show($"{asm.Name} {asm.Version}", "Info")
     End Sub
 
     Private Function EditorText() As String
