@@ -28,9 +28,9 @@ Class MainWindow
     End Sub
 
     Private Sub expander_Expanded(sender As Object, e As RoutedEventArgs) Handles expander.Expanded
-        ' The status area grows by 44 and the tabs shrink by 50.
+        ' The status area grows by 44 and the tabs shrink by 44, so both together stay at 515.
         expander.Height = 99
-        tabControl.Height = 410
+        tabControl.Height = 416
     End Sub
 
     Private Sub MainWindow_Closed(sender As Object, e As EventArgs) Handles Me.Closed
