@@ -16,7 +16,7 @@ Public Interface IOpenFileDlgVM
     ''' <summary>
     ''' The text box is passed as Object, so view models need no WPF control type.
     ''' </summary>
-    Function OpenFileDlg(ActiveRichTextBox As Object) As String
+    Function OpenFileDlg(ActiveTBox As Object) As String
 End Interface
 
 Public Interface ISaveAsFileDlgVM

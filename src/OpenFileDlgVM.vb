@@ -4,14 +4,14 @@ Public Class OpenFileDlgVM
     ''' <summary>
     ''' Puts the chosen file's text into the TextBox or RichTextBox given; returns the file's name, or "" when cancelled.
     ''' </summary>
-    Public Function OpenFileDlg(ActiveRichTextBox As Object) As String Implements IOpenFileDlgVM.OpenFileDlg
+    Public Function OpenFileDlg(ActiveTBox As Object) As String Implements IOpenFileDlgVM.OpenFileDlg
         Dim dlg As New OpenFileDialog
         If dlg.ShowDialog() = True Then
             Dim text = File.ReadAllText(dlg.FileName)
-            If TypeOf ActiveRichTextBox Is RichTextBox Then
-                ActiveRichTextBox.Document = New FlowDocument(New Paragraph(New Run(text)))
+            If TypeOf ActiveTBox Is RichTextBox Then
+                ActiveTBox.Document = New FlowDocument(New Paragraph(New Run(text)))
             Else
-                ActiveRichTextBox.Text = text
+                ActiveTBox.Text = text
             End If
             Return dlg.FileName
         End If
